@@ -33,7 +33,7 @@ Public Class Scaling
                     ' WEIGHT_REQUEST1234.xml; the writer appends, so a repeated name adds a second
                     ' request to the same file.
                     sFileName = "WEIGHT_REQUEST" & Now.Hour & Now.Minute & Now.Second & ".xml"
-                    sFilePath = "C:\shipping\dordanor\request\" & sFileName
+                    sFilePath = "C:\Shipping\ecs\request\" & sFileName
                     Try
                         Dim file As System.IO.StreamWriter
                         file = New System.IO.StreamWriter(sFilePath, True)
@@ -57,7 +57,7 @@ Public Class Scaling
                     Try
                         Dim sXMLPath As String
                         Dim doc As XmlDocument
-                        sXMLPath = "C:\shipping\dordanor\response\" & sFileName
+                        sXMLPath = "C:\Shipping\ecs\response\" & sFileName
                         Try
                             If System.IO.File.Exists(sXMLPath) Then
                                 doc = New XmlDocument()
@@ -111,9 +111,8 @@ Public Class Scaling
                 stream.Write(request, 0, request.Length)
                 stream.Flush()
                 Dim Buffer As Byte() = New Byte(10024) {}
-                ' Read asks for ReceiveBufferSize bytes into a 10025-byte array, so that size must
-                ' not exceed 10025. One Read may return only part of the reply.
-                stream.Read(Buffer, 0, client.ReceiveBufferSize)
+                ' Read asks for at most the array's length. One Read may return only part of the reply.
+                stream.Read(Buffer, 0, Buffer.Length)
                 ' The whole array is decoded, so the unused zero bytes after the reply are shown
                 ' too.
                 Dim read As String = Encoding.ASCII.GetString(Buffer)
@@ -138,9 +137,10 @@ Public Class Scaling
             XMLVendorId = doc.SelectSingleNode("/WeightRequest/Vid").InnerText
             XMLProductId = doc.SelectSingleNode("/WeightRequest/Pid").InnerText
             Dim usbDevice As New USBSCALE(XMLVendorId, XMLProductId, tar)
+            If usbDevice.result IsNot Nothing Then strWeight = usbDevice.result
         Catch ex As Exception
         End Try
-        ' Always "0.0"; nothing in this method assigns strWeight.
+        ' "0.0" when USBSCALE computed no weight.
         Return strWeight
     End Function
     ''' <summary>

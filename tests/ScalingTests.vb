@@ -1,0 +1,193 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
+Imports System.Threading.Tasks
+Imports EvtaRex
+Imports Xunit
+
+Public Class ScalingTests
+    ''' <summary>Shows the dialog as the example does, so that its Load runs.</summary>
+    Private Shared Function Open() As Scaling
+        Dim dialog As New Scaling()
+        dialog.Show()
+        Return dialog
+    End Function
+
+    ''' <summary>
+    ''' Saves what fill sets in a working folder of its own (Mono does not map File.Delete, so a
+    ''' second Save would append to scale.txt) and returns the dialog opened again.
+    ''' </summary>
+    Private Shared Function SaveAndReopen(ByVal fill As Action(Of Scaling)) As Scaling
+        Using place As New Workplace()
+            Dim dialog = Open()
+            fill(dialog)
+            dialog.btnSave.PerformClick()
+            Assert.True(dialog.IsDisposed)
+            Return Open()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub SavedScaleIsShownOnReopen()
+        Dim usb = SaveAndReopen(Sub(d)
+                                    d.cmbScale.SelectedItem = "USB"
+                                    d.txtVid.Text = "0922"
+                                    d.txtPid.Text = "8003"
+                                End Sub)
+        Assert.Equal({"USB", "0922", "8003"}, {usb.cmbScale.Text, usb.txtVid.Text, usb.txtPid.Text})
+        usb.Close()
+
+        Dim network = SaveAndReopen(Sub(d)
+                                        d.cmbScale.SelectedItem = "NetWork Scale"
+                                        d.txtIPaddress.Text = "127.0.0.1"
+                                        d.txtPort.Text = "5001"
+                                        d.txtNSkey.Text = "P"
+                                    End Sub)
+        Assert.Equal({"NetWork Scale", "127.0.0.1", "5001", "P"},
+                     {network.cmbScale.Text, network.txtIPaddress.Text, network.txtPort.Text, network.txtNSkey.Text})
+        network.Close()
+
+        Dim serial = SaveAndReopen(Sub(d)
+                                       d.cmbScale.SelectedItem = "Serial"
+                                       d.cmbBaudRate.SelectedItem = "4800"
+                                       d.cmbDataBits.SelectedItem = "8"
+                                       d.cmbStopBits.SelectedItem = "2"
+                                       d.cmbParityBits.SelectedItem = "Even"
+                                       d.cmbPort.SelectedItem = "COM2"
+                                       d.txtKey.Text = "P"
+                                   End Sub)
+        Assert.Equal({"Serial", "4800", "8", "2", "Even", "COM2", "P"},
+                     {serial.cmbScale.Text, serial.cmbBaudRate.Text, serial.cmbDataBits.Text, serial.cmbStopBits.Text,
+                      serial.cmbParityBits.Text, serial.cmbPort.Text, serial.txtKey.Text})
+        serial.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SaveRefusesUsbWithoutVendorId()
+        Using place As New Workplace()
+            Dim dialog = Open()
+            dialog.cmbScale.SelectedItem = "USB"
+            dialog.txtPid.Text = "8003"
+            dialog.btnSave.PerformClick()
+            Assert.Equal({"Enter Vendor Id"}, place.Messages)
+            Assert.True(dialog.Visible)
+            dialog.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Plugs a stand-in scale of product 8003 that sends report into a folder of its own (no
+    ''' device when report is Nothing).
+    ''' </summary>
+    Private Shared Sub PlugIn(ByVal place As Workplace, ByVal vendor As String, ByVal report As Byte())
+        Dim devices = Path.Combine(place.Folder, vendor)
+        Directory.CreateDirectory(devices)
+        Environment.SetEnvironmentVariable("USBHID_DEVICES", devices)
+        If report IsNot Nothing Then File.WriteAllBytes(Path.Combine(devices, vendor & "_8003"), report)
+    End Sub
+
+    ''' <summary>Clicks Test for a USB scale and returns the message boxes shown.</summary>
+    Private Shared Function TestUsb(ByVal place As Workplace, ByVal vendor As String, ByVal report As Byte()) As String()
+        PlugIn(place, vendor, report)
+        place.Messages.Clear()
+        Dim dialog = Open()
+        dialog.cmbScale.SelectedItem = "USB"
+        dialog.txtVid.Text = vendor
+        dialog.txtPid.Text = "8003"
+        dialog.btnTest.PerformClick()
+        dialog.Close()
+        Return place.Messages.ToArray()
+    End Function
+
+    <Fact>
+    Public Sub UsbTestShowsTheWeightByTheVendorsFormula()
+        Using place As New Workplace()
+            Assert.Equal({"Weight on the Scale is: 0.66"}, TestUsb(place, "0922", {0, 0, 0, 0, 44, 1}))
+            Assert.Equal({"Weight on the Scale is: 2.5"}, TestUsb(place, "0922", {0, 0, 0, 0, 25, 0}))
+            Assert.Equal({"Weight on the Scale is: 3"}, TestUsb(place, "1446", {0, 0, 0, 0, 44, 1}))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UsbTestWithNoDeviceLogsRemovedAndShowsNoWeight()
+        Using place As New Workplace()
+            Assert.Empty(TestUsb(place, "0922", Nothing))
+            Assert.Contains(" REMOVED", File.ReadAllText(place.ShippingFile("ECSLOG.txt")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UsbWeightIsReturnedToACallerWithATarget()
+        Using place As New Workplace()
+            PlugIn(place, "0922", {0, 0, 0, 0, 44, 1})
+            Dim dialog As New Scaling()
+            Const Request = "<WeightRequest><Pid>8003</Pid><Vid>0922</Vid></WeightRequest>"
+            Assert.Equal("0.66", dialog.USBScallingWeightXML(Request, "target"))
+            Environment.SetEnvironmentVariable("USBHID_DEVICES", place.Folder)
+            Assert.Equal("0.0", dialog.USBScallingWeightXML(Request, "target"))
+            Assert.Empty(place.Messages)
+        End Using
+    End Sub
+
+    Private Shared Function TestNetwork(ByVal place As Workplace, ByVal port As Integer) As String
+        Dim dialog = Open()
+        dialog.cmbScale.SelectedItem = "NetWork Scale"
+        dialog.txtIPaddress.Text = "127.0.0.1"
+        dialog.txtPort.Text = port
+        dialog.btnTest.PerformClick()
+        dialog.Close()
+        Return place.Messages.Single().TrimEnd(ChrW(0))
+    End Function
+
+    <Fact>
+    Public Sub NetworkTestShowsTheReplyToTheKey()
+        Using place As New Workplace()
+            Dim listener As New TcpListener(IPAddress.Loopback, 0)
+            listener.Start()
+            Dim scale = Task.Run(Sub()
+                                     Using client = listener.AcceptTcpClient(), stream = client.GetStream()
+                                         If New StreamReader(stream).ReadLine() = "W" Then
+                                             Dim reply = Encoding.ASCII.GetBytes("12.34 lb")
+                                             stream.Write(reply, 0, reply.Length)
+                                         End If
+                                     End Using
+                                 End Sub)
+            Assert.Equal("12.34 lb", TestNetwork(place, CType(listener.LocalEndpoint, IPEndPoint).Port))
+            scale.Wait()
+            listener.Stop()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NetworkTestShowsTheExceptionOfARefusedConnection()
+        Using place As New Workplace()
+            Dim closed As New TcpListener(IPAddress.Loopback, 0)
+            closed.Start()
+            Dim port = CType(closed.LocalEndpoint, IPEndPoint).Port
+            closed.Stop()
+            Assert.StartsWith("Exception:", TestNetwork(place, port))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SerialTestWritesTheRequestIntoTheEcsFolder()
+        Using place As New Workplace()
+            Dim dialog = Open()
+            dialog.cmbScale.SelectedItem = "Serial"
+            dialog.cmbBaudRate.SelectedItem = "9600"
+            dialog.cmbDataBits.SelectedItem = "8"
+            dialog.cmbStopBits.SelectedItem = "2"
+            dialog.cmbParityBits.SelectedItem = "Odd"
+            dialog.cmbPort.SelectedItem = "COM3"
+            dialog.txtKey.Text = "P"
+            dialog.btnTest.PerformClick()
+            dialog.Close()
+            Dim request = File.ReadAllText(Directory.GetFiles(place.ShippingFile("ecs/request")).Single())
+            For Each field In {"<BaudRate>9600</BaudRate>", "<DataBits>8</DataBits>", "<StopBits>2</StopBits>",
+                               "<Parity>Odd</Parity>", "<ComPort>COM3</ComPort>", "<Key>P</Key>"}
+                Assert.Contains(field, request)
+            Next
+        End Using
+    End Sub
+End Class
