@@ -28,6 +28,24 @@ Public Class ScalingTests
         End Using
     End Function
 
+    ''' <summary>Opens the dialog, lets fill set it up, clicks Test and closes it.</summary>
+    Private Shared Sub ClickTest(ByVal fill As Action(Of Scaling))
+        Dim dialog = Open()
+        fill(dialog)
+        dialog.btnTest.PerformClick()
+        dialog.Close()
+    End Sub
+
+    Private Shared Sub ChooseSerial(ByVal d As Scaling)
+        d.cmbScale.SelectedItem = "Serial"
+        d.cmbBaudRate.SelectedItem = "4800"
+        d.cmbDataBits.SelectedItem = "8"
+        d.cmbStopBits.SelectedItem = "2"
+        d.cmbParityBits.SelectedItem = "Even"
+        d.cmbPort.SelectedItem = "COM2"
+        d.txtKey.Text = "P"
+    End Sub
+
     <Fact>
     Public Sub SavedScaleIsShownOnReopen()
         Dim usb = SaveAndReopen(Sub(d)
@@ -48,15 +66,7 @@ Public Class ScalingTests
                      {network.cmbScale.Text, network.txtIPaddress.Text, network.txtPort.Text, network.txtNSkey.Text})
         network.Close()
 
-        Dim serial = SaveAndReopen(Sub(d)
-                                       d.cmbScale.SelectedItem = "Serial"
-                                       d.cmbBaudRate.SelectedItem = "4800"
-                                       d.cmbDataBits.SelectedItem = "8"
-                                       d.cmbStopBits.SelectedItem = "2"
-                                       d.cmbParityBits.SelectedItem = "Even"
-                                       d.cmbPort.SelectedItem = "COM2"
-                                       d.txtKey.Text = "P"
-                                   End Sub)
+        Dim serial = SaveAndReopen(AddressOf ChooseSerial)
         Assert.Equal({"Serial", "4800", "8", "2", "Even", "COM2", "P"},
                      {serial.cmbScale.Text, serial.cmbBaudRate.Text, serial.cmbDataBits.Text, serial.cmbStopBits.Text,
                       serial.cmbParityBits.Text, serial.cmbPort.Text, serial.txtKey.Text})
@@ -91,12 +101,11 @@ Public Class ScalingTests
     Private Shared Function TestUsb(ByVal place As Workplace, ByVal vendor As String, ByVal report As Byte()) As String()
         PlugIn(place, vendor, report)
         place.Messages.Clear()
-        Dim dialog = Open()
-        dialog.cmbScale.SelectedItem = "USB"
-        dialog.txtVid.Text = vendor
-        dialog.txtPid.Text = "8003"
-        dialog.btnTest.PerformClick()
-        dialog.Close()
+        ClickTest(Sub(d)
+                      d.cmbScale.SelectedItem = "USB"
+                      d.txtVid.Text = vendor
+                      d.txtPid.Text = "8003"
+                  End Sub)
         Return place.Messages.ToArray()
     End Function
 
@@ -131,12 +140,11 @@ Public Class ScalingTests
     End Sub
 
     Private Shared Function TestNetwork(ByVal place As Workplace, ByVal port As Integer) As String
-        Dim dialog = Open()
-        dialog.cmbScale.SelectedItem = "NetWork Scale"
-        dialog.txtIPaddress.Text = "127.0.0.1"
-        dialog.txtPort.Text = port
-        dialog.btnTest.PerformClick()
-        dialog.Close()
+        ClickTest(Sub(d)
+                      d.cmbScale.SelectedItem = "NetWork Scale"
+                      d.txtIPaddress.Text = "127.0.0.1"
+                      d.txtPort.Text = port
+                  End Sub)
         Return place.Messages.Single().TrimEnd(ChrW(0))
     End Function
 
@@ -173,19 +181,10 @@ Public Class ScalingTests
     <Fact>
     Public Sub SerialTestWritesTheRequestIntoTheEcsFolder()
         Using place As New Workplace()
-            Dim dialog = Open()
-            dialog.cmbScale.SelectedItem = "Serial"
-            dialog.cmbBaudRate.SelectedItem = "9600"
-            dialog.cmbDataBits.SelectedItem = "8"
-            dialog.cmbStopBits.SelectedItem = "2"
-            dialog.cmbParityBits.SelectedItem = "Odd"
-            dialog.cmbPort.SelectedItem = "COM3"
-            dialog.txtKey.Text = "P"
-            dialog.btnTest.PerformClick()
-            dialog.Close()
+            ClickTest(AddressOf ChooseSerial)
             Dim request = File.ReadAllText(Directory.GetFiles(place.ShippingFile("ecs/request")).Single())
-            For Each field In {"<BaudRate>9600</BaudRate>", "<DataBits>8</DataBits>", "<StopBits>2</StopBits>",
-                               "<Parity>Odd</Parity>", "<ComPort>COM3</ComPort>", "<Key>P</Key>"}
+            For Each field In {"<BaudRate>4800</BaudRate>", "<DataBits>8</DataBits>", "<StopBits>2</StopBits>",
+                               "<Parity>Even</Parity>", "<ComPort>COM2</ComPort>", "<Key>P</Key>"}
                 Assert.Contains(field, request)
             Next
         End Using
