@@ -4,29 +4,36 @@ Imports EvtaRex
 Imports Xunit
 
 Public Class PrinterConfigurationTests
+    ''' <summary>
+    ''' Sets the label, laser and default printers and the Adobe path, saves, checks the globals and
+    ''' returns the dialog opened again, showing the choices.
+    ''' </summary>
+    Private Shared Function SaveAndReopen(ByVal place As Workplace, ByVal dialog As PrinterConfiguration,
+                                          ByVal ParamArray choices() As String) As PrinterConfiguration
+        dialog.CMB_Label.Text = choices(0)
+        dialog.cmb_laser.Text = choices(1)
+        dialog.cmb_default.Text = choices(2)
+        dialog.txtadobepath.Text = choices(3)
+        place.Messages.Clear()
+        dialog.btn_Save.PerformClick()
+        Assert.Equal({"Successfully Saved"}, place.Messages)
+        Assert.True(dialog.IsDisposed)
+        Assert.Equal({choices(0), choices(1)}, {globalprinter, laserprinter})
+
+        Dim reopened As New PrinterConfiguration()
+        reopened.Show()
+        Assert.Equal(choices, {reopened.CMB_Label.Text, reopened.cmb_laser.Text, reopened.cmb_default.Text, reopened.txtadobepath.Text})
+        Return reopened
+    End Function
+
     <Fact>
-    Public Sub SavedChoicesAreShownAgainAndSetTheGlobals()
+    Public Sub SavedChoicesAreShownAgainAndASecondSaveReplacesThem()
         Using place As New Workplace()
             Dim dialog As New PrinterConfiguration()
             dialog.Show()
-            dialog.CMB_Label.Text = "Zebra"
-            dialog.cmb_laser.Text = "LaserJet"
-            dialog.cmb_default.Text = "Office"
-            dialog.btn_Save.PerformClick()
-
-            Assert.Equal({"Successfully Saved"}, place.Messages)
-            Assert.True(dialog.IsDisposed)
-            Assert.Equal("Zebra", globalprinter)
-            Assert.Equal("LaserJet", laserprinter)
-            ' Load looks for Laser.txt with File.Exists, which MONO_IOMAP does not map, so the laser
-            ' choice is checked in its file rather than on reopen.
-            Assert.Equal("LaserJet" & Environment.NewLine, File.ReadAllText(place.ShippingFile("Printers/Laser.txt")))
-
-            Dim reopened As New PrinterConfiguration()
-            reopened.Show()
-            Assert.Equal("Zebra", reopened.CMB_Label.Text)
-            Assert.Equal("Office", reopened.cmb_default.Text)
-            reopened.Close()
+            dialog = SaveAndReopen(place, dialog, "Zebra", "LaserJet", "Office", "/opt/first/AcroRd32.exe")
+            dialog = SaveAndReopen(place, dialog, "Eltron", "Brother", "Front desk", "/opt/second/AcroRd32.exe")
+            dialog.Close()
         End Using
     End Sub
 
@@ -37,7 +44,7 @@ Public Class PrinterConfigurationTests
             dialog.Show()
             dialog.CMB_Label.Text = ""
             dialog.btn_Save.PerformClick()
-            Assert.False(File.Exists(place.ShippingFile("Printers/LabelPrinter.txt")))
+            Assert.False(File.Exists(place.ShippingFile("Printers\LabelPrinter.txt")))
 
             Dim reopened As New PrinterConfiguration()
             reopened.Show()

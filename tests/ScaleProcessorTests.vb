@@ -12,12 +12,12 @@ Public Class ScaleProcessorTests
     <Fact>
     Public Sub MainShowsThePortErrorAndWritesNoResponse()
         Using place As New Workplace()
-            File.WriteAllText(place.ShippingFile("ecs/request/WEIGHT_REQUEST1.xml"),
+            File.WriteAllText(place.ShippingFile("ecs\request\WEIGHT_REQUEST1.xml"),
                 "<WeightRequest><BaudRate>9600</BaudRate><DataBits>8</DataBits><StopBits>1</StopBits>" &
                 "<Parity>None</Parity><ComPort>COM9</ComPort><Key>W</Key></WeightRequest>")
             Module1.Main({"WEIGHT_REQUEST1.xml"})
             Assert.Contains("port", place.Messages.Single(), StringComparison.OrdinalIgnoreCase)
-            Assert.Empty(Directory.GetFiles(place.ShippingFile("ecs/response")))
+            Assert.Empty(place.ShippingFiles("ecs\response\"))
         End Using
     End Sub
 End Class

@@ -14,18 +14,12 @@ Public Class ScalingTests
         Return dialog
     End Function
 
-    ''' <summary>
-    ''' Saves what fill sets in a working folder of its own (Mono does not map File.Delete, so a
-    ''' second Save would append to scale.txt) and returns the dialog opened again.
-    ''' </summary>
-    Private Shared Function SaveAndReopen(ByVal fill As Action(Of Scaling)) As Scaling
-        Using place As New Workplace()
-            Dim dialog = Open()
-            fill(dialog)
-            dialog.btnSave.PerformClick()
-            Assert.True(dialog.IsDisposed)
-            Return Open()
-        End Using
+    ''' <summary>Lets fill set up the dialog, saves, and returns the dialog opened again.</summary>
+    Private Shared Function SaveAndReopen(ByVal dialog As Scaling, ByVal fill As Action(Of Scaling)) As Scaling
+        fill(dialog)
+        dialog.btnSave.PerformClick()
+        Assert.True(dialog.IsDisposed)
+        Return Open()
     End Function
 
     ''' <summary>Opens the dialog, lets fill set it up, clicks Test and closes it.</summary>
@@ -47,30 +41,30 @@ Public Class ScalingTests
     End Sub
 
     <Fact>
-    Public Sub SavedScaleIsShownOnReopen()
-        Dim usb = SaveAndReopen(Sub(d)
-                                    d.cmbScale.SelectedItem = "USB"
-                                    d.txtVid.Text = "0922"
-                                    d.txtPid.Text = "8003"
-                                End Sub)
-        Assert.Equal({"USB", "0922", "8003"}, {usb.cmbScale.Text, usb.txtVid.Text, usb.txtPid.Text})
-        usb.Close()
+    Public Sub EachSavedScaleReplacesTheLastAndIsShownOnReopen()
+        Using place As New Workplace()
+            Dim usb = SaveAndReopen(Open(), Sub(d)
+                                                d.cmbScale.SelectedItem = "USB"
+                                                d.txtVid.Text = "0922"
+                                                d.txtPid.Text = "8003"
+                                            End Sub)
+            Assert.Equal({"USB", "0922", "8003"}, {usb.cmbScale.Text, usb.txtVid.Text, usb.txtPid.Text})
 
-        Dim network = SaveAndReopen(Sub(d)
-                                        d.cmbScale.SelectedItem = "NetWork Scale"
-                                        d.txtIPaddress.Text = "127.0.0.1"
-                                        d.txtPort.Text = "5001"
-                                        d.txtNSkey.Text = "P"
-                                    End Sub)
-        Assert.Equal({"NetWork Scale", "127.0.0.1", "5001", "P"},
-                     {network.cmbScale.Text, network.txtIPaddress.Text, network.txtPort.Text, network.txtNSkey.Text})
-        network.Close()
+            Dim network = SaveAndReopen(usb, Sub(d)
+                                                 d.cmbScale.SelectedItem = "NetWork Scale"
+                                                 d.txtIPaddress.Text = "127.0.0.1"
+                                                 d.txtPort.Text = "5001"
+                                                 d.txtNSkey.Text = "P"
+                                             End Sub)
+            Assert.Equal({"NetWork Scale", "127.0.0.1", "5001", "P"},
+                         {network.cmbScale.Text, network.txtIPaddress.Text, network.txtPort.Text, network.txtNSkey.Text})
 
-        Dim serial = SaveAndReopen(AddressOf ChooseSerial)
-        Assert.Equal({"Serial", "4800", "8", "2", "Even", "COM2", "P"},
-                     {serial.cmbScale.Text, serial.cmbBaudRate.Text, serial.cmbDataBits.Text, serial.cmbStopBits.Text,
-                      serial.cmbParityBits.Text, serial.cmbPort.Text, serial.txtKey.Text})
-        serial.Close()
+            Dim serial = SaveAndReopen(network, AddressOf ChooseSerial)
+            Assert.Equal({"Serial", "4800", "8", "2", "Even", "COM2", "P"},
+                         {serial.cmbScale.Text, serial.cmbBaudRate.Text, serial.cmbDataBits.Text, serial.cmbStopBits.Text,
+                          serial.cmbParityBits.Text, serial.cmbPort.Text, serial.txtKey.Text})
+            serial.Close()
+        End Using
     End Sub
 
     <Fact>
@@ -182,7 +176,7 @@ Public Class ScalingTests
     Public Sub SerialTestWritesTheRequestIntoTheEcsFolder()
         Using place As New Workplace()
             ClickTest(AddressOf ChooseSerial)
-            Dim request = File.ReadAllText(Directory.GetFiles(place.ShippingFile("ecs/request")).Single())
+            Dim request = File.ReadAllText(place.ShippingFiles("ecs\request\").Single())
             For Each field In {"<BaudRate>4800</BaudRate>", "<DataBits>8</DataBits>", "<StopBits>2</StopBits>",
                                "<Parity>Even</Parity>", "<ComPort>COM2</ComPort>", "<Key>P</Key>"}
                 Assert.Contains(field, request)

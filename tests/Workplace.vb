@@ -6,8 +6,8 @@ Imports Xunit
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' A working folder of its own for one test, holding the C:/Shipping folders, and a watcher that
-''' closes each message box the job opens and keeps its text.
+''' A working folder of its own for one test, where each C:\Shipping\... path is one plain file
+''' name, and a watcher that closes each message box the job opens and keeps its text.
 ''' </summary>
 Public Class Workplace
     Implements IDisposable
@@ -17,15 +17,22 @@ Public Class Workplace
     Private WithEvents watcher As New Timer With {.Interval = 50}
 
     Public Sub New()
-        For Each shipping In {"C:/Shipping/Printers", "C:/Shipping/ecs/request", "C:/Shipping/ecs/response"}
-            Directory.CreateDirectory(Path.Combine(Folder, shipping))
-        Next
+        Directory.CreateDirectory(Folder)
         Environment.CurrentDirectory = Folder
+        ' Windows takes both spellings of the laser file for one file; the link stands in for that.
+        Process.Start("ln", "-s ""C:\Shipping\Printers\Laser.txt"" ""C:\shipping\Printers\Laser.txt""").WaitForExit()
         watcher.Start()
     End Sub
 
+    ''' <summary>The plain file that C:\Shipping\name names, name spelled with backslashes.</summary>
     Public Function ShippingFile(ByVal name As String) As String
-        Return Path.Combine(Folder, "C:/Shipping", name)
+        Return Path.Combine(Folder, "C:\Shipping\" & name)
+    End Function
+
+    ''' <summary>The files whose C:\Shipping\... name starts with prefix, in any letter case.</summary>
+    Public Function ShippingFiles(ByVal prefix As String) As String()
+        Return Directory.GetFiles(Folder).Where(
+            Function(f) Path.GetFileName(f).StartsWith("C:\Shipping\" & prefix, StringComparison.OrdinalIgnoreCase)).ToArray()
     End Function
 
     Private Sub watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watcher.Tick
@@ -41,8 +48,6 @@ Public Class Workplace
     Public Sub Dispose() Implements IDisposable.Dispose
         watcher.Dispose()
         Environment.CurrentDirectory = previous
-        ' Under MONO_IOMAP the folder that PrinterConfiguration_Load creates is named
-        ' "C:\Shipping\Printers" to the letter, and Mono maps the name away when it deletes it.
-        Process.Start("rm", "-rf " & Folder).WaitForExit()
+        Directory.Delete(Folder, True)
     End Sub
 End Class
