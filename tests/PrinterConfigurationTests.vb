@@ -54,7 +54,20 @@ Public Class PrinterConfigurationTests
     End Sub
 
     <Fact>
-    Public Sub AdobePathComesFromTheRegistryWithoutAdobeTxt()
+    Public Sub AFailedWriteIsShownAndTheDialogStaysOpen()
+        Using place As New Workplace()
+            Directory.CreateDirectory(place.ShippingFile("Printers\DefaultPrinter.txt"))
+            Dim dialog As New PrinterConfiguration()
+            dialog.Show()
+            dialog.btn_Save.PerformClick()
+            Assert.NotEqual("Successfully Saved", place.Messages.Single())
+            Assert.False(dialog.IsDisposed)
+            dialog.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdobePathComesFromTheRegistryOnlyUntilAPathIsSaved()
         Const AppPath = "SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe"
         Using place As New Workplace()
             Registry.SetValue("HKEY_LOCAL_MACHINE\" & AppPath, "", "/opt/acrobat/AcroRd32.exe")
@@ -62,7 +75,7 @@ Public Class PrinterConfigurationTests
                 Dim dialog As New PrinterConfiguration()
                 dialog.Show()
                 Assert.Equal("/opt/acrobat/AcroRd32.exe", dialog.txtadobepath.Text)
-                dialog.Close()
+                SaveAndReopen(place, dialog, "Zebra", "LaserJet", "Office", "/opt/mine/AcroRd32.exe").Close()
             Finally
                 Registry.LocalMachine.DeleteSubKey(AppPath)
             End Try

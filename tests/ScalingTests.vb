@@ -32,7 +32,7 @@ Public Class ScalingTests
 
     Private Shared Sub ChooseSerial(ByVal d As Scaling)
         d.cmbScale.SelectedItem = "Serial"
-        d.cmbBaudRate.SelectedItem = "4800"
+        d.cmbBaudRate.SelectedItem = "115200"
         d.cmbDataBits.SelectedItem = "8"
         d.cmbStopBits.SelectedItem = "2"
         d.cmbParityBits.SelectedItem = "Even"
@@ -43,39 +43,44 @@ Public Class ScalingTests
     <Fact>
     Public Sub EachSavedScaleReplacesTheLastAndIsShownOnReopen()
         Using place As New Workplace()
-            Dim usb = SaveAndReopen(Open(), Sub(d)
-                                                d.cmbScale.SelectedItem = "USB"
-                                                d.txtVid.Text = "0922"
-                                                d.txtPid.Text = "8003"
-                                            End Sub)
-            Assert.Equal({"USB", "0922", "8003"}, {usb.cmbScale.Text, usb.txtVid.Text, usb.txtPid.Text})
+            Dim serial = SaveAndReopen(Open(), AddressOf ChooseSerial)
+            Assert.Equal({"Serial", "115200", "8", "2", "Even", "COM2", "P"},
+                         {serial.cmbScale.Text, serial.cmbBaudRate.Text, serial.cmbDataBits.Text, serial.cmbStopBits.Text,
+                          serial.cmbParityBits.Text, serial.cmbPort.Text, serial.txtKey.Text})
 
-            Dim network = SaveAndReopen(usb, Sub(d)
-                                                 d.cmbScale.SelectedItem = "NetWork Scale"
-                                                 d.txtIPaddress.Text = "127.0.0.1"
-                                                 d.txtPort.Text = "5001"
-                                                 d.txtNSkey.Text = "P"
-                                             End Sub)
+            Dim network = SaveAndReopen(serial, Sub(d)
+                                                    d.cmbScale.SelectedItem = "NetWork Scale"
+                                                    d.txtIPaddress.Text = "127.0.0.1"
+                                                    d.txtPort.Text = "5001"
+                                                    d.txtNSkey.Text = "P"
+                                                End Sub)
             Assert.Equal({"NetWork Scale", "127.0.0.1", "5001", "P"},
                          {network.cmbScale.Text, network.txtIPaddress.Text, network.txtPort.Text, network.txtNSkey.Text})
 
-            Dim serial = SaveAndReopen(network, AddressOf ChooseSerial)
-            Assert.Equal({"Serial", "4800", "8", "2", "Even", "COM2", "P"},
-                         {serial.cmbScale.Text, serial.cmbBaudRate.Text, serial.cmbDataBits.Text, serial.cmbStopBits.Text,
-                          serial.cmbParityBits.Text, serial.cmbPort.Text, serial.txtKey.Text})
-            serial.Close()
+            Dim usb = SaveAndReopen(network, Sub(d)
+                                                 d.cmbScale.SelectedItem = "USB"
+                                                 d.txtVid.Text = "0922"
+                                                 d.txtPid.Text = "8003"
+                                             End Sub)
+            Assert.Equal({"USB", "0922", "8003"}, {usb.cmbScale.Text, usb.txtVid.Text, usb.txtPid.Text})
+            Assert.Equal({"USB", "0922", "8003"}, File.ReadAllLines(place.ShippingFile("scale.txt")))
+            usb.Close()
         End Using
     End Sub
 
     <Fact>
-    Public Sub SaveRefusesUsbWithoutVendorId()
+    Public Sub SaveRefusesUsbWithoutVendorIdAndKeepsTheSavedScale()
         Using place As New Workplace()
-            Dim dialog = Open()
-            dialog.cmbScale.SelectedItem = "USB"
-            dialog.txtPid.Text = "8003"
+            Dim dialog = SaveAndReopen(Open(), Sub(d)
+                                                   d.cmbScale.SelectedItem = "USB"
+                                                   d.txtVid.Text = "0922"
+                                                   d.txtPid.Text = "8003"
+                                               End Sub)
+            dialog.txtVid.Text = ""
             dialog.btnSave.PerformClick()
             Assert.Equal({"Enter Vendor Id"}, place.Messages)
             Assert.True(dialog.Visible)
+            Assert.Equal({"USB", "0922", "8003"}, File.ReadAllLines(place.ShippingFile("scale.txt")))
             dialog.Close()
         End Using
     End Sub
@@ -107,7 +112,7 @@ Public Class ScalingTests
     Public Sub UsbTestShowsTheWeightByTheVendorsFormula()
         Using place As New Workplace()
             Assert.Equal({"Weight on the Scale is: 0.66"}, TestUsb(place, "0922", {0, 0, 0, 0, 44, 1}))
-            Assert.Equal({"Weight on the Scale is: 2.5"}, TestUsb(place, "0922", {0, 0, 0, 0, 25, 0}))
+            Assert.Equal({"Weight on the Scale is: 0.44"}, TestUsb(place, "0922", {0, 0, 0, 0, 200, 0}))
             Assert.Equal({"Weight on the Scale is: 3"}, TestUsb(place, "1446", {0, 0, 0, 0, 44, 1}))
         End Using
     End Sub
@@ -177,7 +182,7 @@ Public Class ScalingTests
         Using place As New Workplace()
             ClickTest(AddressOf ChooseSerial)
             Dim request = File.ReadAllText(place.ShippingFiles("ecs\request\").Single())
-            For Each field In {"<BaudRate>4800</BaudRate>", "<DataBits>8</DataBits>", "<StopBits>2</StopBits>",
+            For Each field In {"<BaudRate>115200</BaudRate>", "<DataBits>8</DataBits>", "<StopBits>2</StopBits>",
                                "<Parity>Even</Parity>", "<ComPort>COM2</ComPort>", "<Key>P</Key>"}
                 Assert.Contains(field, request)
             Next

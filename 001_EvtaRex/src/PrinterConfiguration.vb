@@ -144,7 +144,7 @@ Public Class PrinterConfiguration
 
                     appPath = strDrive
 
-                    path1 = path
+                    ' The saved path in path1 is kept; the registry value only fills an empty one.
                     If path1 = "" Then
                         path1 = path
                     End If
@@ -251,6 +251,7 @@ Public Class PrinterConfiguration
     End Function
 
     Private Sub btn_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Save.Click
+        Dim saveError As String = ""
         Try
             ' Deleting first means the append-mode writer starts an empty file, so only the
             ' current value is stored.
@@ -264,10 +265,10 @@ Public Class PrinterConfiguration
                 writer.Close()
                 writer.Dispose()
             Catch ex As Exception
-
+                saveError = ex.Message
             End Try
         Catch ex As Exception
-
+            saveError = ex.Message
         End Try
 
         Try
@@ -276,17 +277,17 @@ Public Class PrinterConfiguration
             End If
             Try
                 Dim writer As New StreamWriter("C:\Shipping\Printers\printsettings.txt", True)
-                writer.Write(txtx.Text)
-                writer.Write(txty.Text)
-                writer.Write(txtwidth.Text)
+                writer.WriteLine(txtx.Text)
+                writer.WriteLine(txty.Text)
+                writer.WriteLine(txtwidth.Text)
                 writer.Write(txtheight.Text)
                 writer.Close()
                 writer.Dispose()
             Catch ex As Exception
-
+                saveError = ex.Message
             End Try
         Catch ex As Exception
-
+            saveError = ex.Message
         End Try
 
         Try
@@ -305,11 +306,11 @@ Public Class PrinterConfiguration
                     ' This is updated only after the file write succeeded.
                     globalprinter = (CMB_Label.Text)
                 Catch ex As Exception
-
+                    saveError = ex.Message
                 End Try
             End If
         Catch ex As Exception
-
+            saveError = ex.Message
         End Try
 
         Try
@@ -323,7 +324,7 @@ Public Class PrinterConfiguration
             End Using
 
         Catch ex As Exception
-
+            saveError = ex.Message
         End Try
 
         Try
@@ -340,11 +341,14 @@ Public Class PrinterConfiguration
                 End Using
             End If
         Catch ex As Exception
-
+            saveError = ex.Message
         End Try
 
-        ' This message shows and the form closes even if a write failed, because every block above
-        ' catches and ignores its exception.
+        ' Each block above keeps the last error, which is shown instead, and the form stays open.
+        If saveError <> "" Then
+            MsgBox(saveError)
+            Return
+        End If
         MsgBox("Successfully Saved")
         Me.Close()
 

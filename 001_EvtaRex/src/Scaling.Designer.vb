@@ -194,7 +194,7 @@ Partial Class Scaling
         '
         Me.cmbBaudRate.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbBaudRate.FormattingEnabled = True
-        Me.cmbBaudRate.Items.AddRange(New Object() {"Select", "300", "600", "1200", "2400", "4800", "9600", "14400", "28800", "36000", "11500"})
+        Me.cmbBaudRate.Items.AddRange(New Object() {"Select", "300", "600", "1200", "2400", "4800", "9600", "14400", "28800", "36000", "115200"})
         Me.cmbBaudRate.Location = New System.Drawing.Point(89, 46)
         Me.cmbBaudRate.Margin = New System.Windows.Forms.Padding(4, 4, 4, 4)
         Me.cmbBaudRate.Name = "cmbBaudRate"

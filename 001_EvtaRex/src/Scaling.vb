@@ -19,29 +19,28 @@ Public Class Scaling
                     Dim sXML As String
                     Dim sFileName As String
                     Dim sFilePath As String
-                    ' Field text is inserted without escaping, so "<" or "&" in a field makes the
-                    ' request invalid XML.
+                    ' The lists hold plain values; the key is typed, so it is escaped for XML.
                     sXML = "<WeightRequest>" & vbCrLf
                     sXML = sXML & "<BaudRate>" & cmbBaudRate.Text & "</BaudRate> " & vbCrLf
                     sXML = sXML & "<DataBits>" & cmbDataBits.Text & "</DataBits> " & vbCrLf
                     sXML = sXML & "<StopBits>" & cmbStopBits.Text & "</StopBits> " & vbCrLf
                     sXML = sXML & "<Parity>" & cmbParityBits.Text & "</Parity> " & vbCrLf
                     sXML = sXML & "<ComPort>" & cmbPort.Text & "</ComPort> " & vbCrLf
-                    sXML = sXML & "<Key>" & txtKey.Text & "</Key> " & vbCrLf
+                    sXML = sXML & "<Key>" & System.Security.SecurityElement.Escape(txtKey.Text) & "</Key> " & vbCrLf
                     sXML = sXML & "</WeightRequest>"
-                    ' Names are not zero-padded, so 1:23:04 and 12:03:04 both give
-                    ' WEIGHT_REQUEST1234.xml; the writer appends, so a repeated name adds a second
-                    ' request to the same file.
-                    sFileName = "WEIGHT_REQUEST" & Now.Hour & Now.Minute & Now.Second & ".xml"
+                    ' Two digits each for hour, minute and second; a repeated name replaces the
+                    ' earlier request.
+                    sFileName = "WEIGHT_REQUEST" & Now.ToString("HHmmss") & ".xml"
                     sFilePath = "C:\Shipping\ecs\request\" & sFileName
                     Try
                         Dim file As System.IO.StreamWriter
-                        file = New System.IO.StreamWriter(sFilePath, True)
+                        file = New System.IO.StreamWriter(sFilePath, False)
                         file.WriteLine(sXML)
                         file.Close()
                         file.Dispose()
                     Catch ex As Exception
-
+                        MsgBox(ex.Message)
+                        Return
                     End Try
 
                     StartarInfo = New ProcessStartInfo()
@@ -68,7 +67,7 @@ Public Class Scaling
                                 MsgBox("Weight : " & doc.GetElementsByTagName("Weight")(0).InnerText, MsgBoxStyle.Information, "Scaling Weight Informatin")
                             End If
                         Catch ex As Exception
-
+                            MsgBox(ex.Message)
                         End Try
                     Catch ex As Exception
 
@@ -96,27 +95,28 @@ Public Class Scaling
         '//-----------
         If cmbScale.SelectedIndex = 3 Then
             Try
-                Dim client As New TcpClient
-                Try
-                    ' Val returns 0 for non-numeric text, so a bad port becomes port 0.
-                    client.Connect(txtIPaddress.Text, CInt(Val(txtPort.Text)))
-                Catch ex As Exception
+                Using client As New TcpClient
+                    Try
+                        ' Val returns 0 for non-numeric text, so a bad port becomes port 0.
+                        client.Connect(txtIPaddress.Text, CInt(Val(txtPort.Text)))
+                    Catch ex As Exception
 
-                End Try
-                ' If Connect failed above, GetStream throws here and the outer Catch shows the
-                ' message.
-                Dim stream As NetworkStream = client.GetStream()
-                ' The key is sent as ASCII and ends with CR LF.
-                Dim request As Byte() = Encoding.ASCII.GetBytes(txtNSkey.Text & vbCrLf)
-                stream.Write(request, 0, request.Length)
-                stream.Flush()
-                Dim Buffer As Byte() = New Byte(10024) {}
-                ' Read asks for at most the array's length. One Read may return only part of the reply.
-                stream.Read(Buffer, 0, Buffer.Length)
-                ' The whole array is decoded, so the unused zero bytes after the reply are shown
-                ' too.
-                Dim read As String = Encoding.ASCII.GetString(Buffer)
-                MsgBox(read)
+                    End Try
+                    ' If Connect failed above, GetStream throws here and the outer Catch shows the
+                    ' message.
+                    Dim stream As NetworkStream = client.GetStream()
+                    ' The key is sent as ASCII and ends with CR LF.
+                    Dim request As Byte() = Encoding.ASCII.GetBytes(txtNSkey.Text & vbCrLf)
+                    stream.Write(request, 0, request.Length)
+                    stream.Flush()
+                    Dim Buffer As Byte() = New Byte(10024) {}
+                    ' Read asks for at most the array's length. One Read may return only part of the reply.
+                    stream.Read(Buffer, 0, Buffer.Length)
+                    ' The whole array is decoded, so the unused zero bytes after the reply are shown
+                    ' too.
+                    Dim read As String = Encoding.ASCII.GetString(Buffer)
+                    MsgBox(read)
+                End Using
             Catch ex As Exception
                 MsgBox("Exception:" & ex.Message)
             End Try
@@ -151,16 +151,10 @@ Public Class Scaling
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Try
             Try
-                ' The old file is deleted before validation, so a failed check leaves an empty
-                ' scale.txt.
-                If IO.File.Exists("C:\Shipping\scale.txt") = True Then
-                    IO.File.Delete("C:\Shipping\scale.txt")
-                End If
-            Catch ex As Exception
-            End Try
-            Try
+                ' scale.txt is opened without emptying it, so a failed check keeps the saved scale;
+                ' it is emptied only once the fields pass.
                 Dim file1 As System.IO.StreamWriter
-                file1 = New System.IO.StreamWriter("C:\Shipping\scale.txt", True)
+                file1 = New System.IO.StreamWriter(New IO.FileStream("C:\Shipping\scale.txt", IO.FileMode.OpenOrCreate))
 
                 ' These names must match the cmbScale items and the names Scaling_Load compares
                 ' against.
@@ -178,6 +172,7 @@ Public Class Scaling
                         Return
                     End If
 
+                    file1.BaseStream.SetLength(0)
                     file1.WriteLine(cmbScale.Text)
                     file1.WriteLine(txtVid.Text)
                     file1.Write(txtPid.Text)
@@ -204,6 +199,7 @@ Public Class Scaling
                         Return
                     End If
 
+                    file1.BaseStream.SetLength(0)
                     file1.WriteLine(cmbScale.Text)
                     file1.WriteLine(txtIPaddress.Text)
                     file1.WriteLine(txtPort.Text)
@@ -226,6 +222,7 @@ Public Class Scaling
                         Return
                     End If
                     Try
+                        file1.BaseStream.SetLength(0)
                         file1.WriteLine(cmbScale.Text)
                         file1.WriteLine(cmbBaudRate.Text)
                         file1.WriteLine(cmbDataBits.Text)
@@ -236,7 +233,9 @@ Public Class Scaling
                         file1.Close()
                         file1.Dispose()
                     Catch ex As Exception
-
+                        MsgBox(ex.Message)
+                        file1.Dispose()
+                        Return
                     End Try
                     Me.Close()
                 Else
@@ -247,7 +246,7 @@ Public Class Scaling
                 End If
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         Catch ex As Exception
         End Try

@@ -100,9 +100,9 @@ Public Class USBSCALE
             If vendorid = "0922" Then
                 Try
                     ' The Double is compared with "0" by VB's implicit conversion. When the high
-                    ' byte is zero, the low byte alone gives tenths, e.g. 25 gives 2.5.
+                    ' byte is zero, the low byte alone is scaled the same way, e.g. 200 gives 0.44.
                     If byte2 = "0" Then
-                        totalweight = byte1 / 10
+                        totalweight = FormatNumber(byte1 * 0.00220462262, 2)
 
                     Else
                         ' Little-endian 16-bit value scaled by 0.00220462262, e.g. byte1=44 and
