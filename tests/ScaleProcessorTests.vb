@@ -10,13 +10,14 @@ Public Class ScaleProcessorTests
     End Sub
 
     <Fact>
-    Public Sub MainShowsThePortErrorAndWritesNoResponse()
+    Public Sub MainShowsWhyThePortDidNotOpenAndWritesNoResponse()
         Using place As New Workplace()
             File.WriteAllText(place.ShippingFile("ecs\request\WEIGHT_REQUEST1.xml"),
                 "<WeightRequest><BaudRate>9600</BaudRate><DataBits>8</DataBits><StopBits>1</StopBits>" &
                 "<Parity>None</Parity><ComPort>COM9</ComPort><Key>W</Key></WeightRequest>")
             Module1.Main({"WEIGHT_REQUEST1.xml"})
-            Assert.Contains("port", place.Messages.Single(), StringComparison.OrdinalIgnoreCase)
+            Dim openError = Assert.ThrowsAny(Of Exception)(Sub() Call New IO.Ports.SerialPort("COM9").Open())
+            Assert.Equal(openError.Message, place.Messages.Single())
             Assert.Empty(place.ShippingFiles("ecs\response\"))
         End Using
     End Sub

@@ -45,6 +45,7 @@ Module Module1
 
                     End Try
                 Catch ex As Exception
+                    Throw
                 End Try
                 respmsg = ""
 
@@ -110,10 +111,10 @@ Module Module1
                     Console.WriteLine("Trim Response Message is : " + respmsg)
                     respmsg = RemoveChars(respmsg)
                     Console.WriteLine("After Trim Response Message is : " + respmsg)
-                    ' The port stays open for more data until the cleaned weight has at least
-                    ' three characters. A response file is still written for the shorter partial
-                    ' value.
-                    If respmsg.Length > 2 Then
+                    ' The port stays open for more data until the reply ends with a line break and
+                    ' the cleaned weight has at least three characters. A response file is still
+                    ' written for each partial value.
+                    If respmsg.Length > 2 And finalresponse.TrimEnd(ControlChars.Cr, ControlChars.Lf) <> finalresponse Then
                         ComPort.Close()
                     End If
                     Try
@@ -124,8 +125,8 @@ Module Module1
                         xmlstring = xmlstring + "</Weight>" & vbNewLine
                         xmlstring = xmlstring + "</WeightResponse>"
 
-                        ' FileMode.Create overwrites the file, so the last received piece decides
-                        ' the final weight.
+                        ' FileMode.Create overwrites the file, so the last write holds every piece
+                        ' received so far.
                         Dim fs As New System.IO.FileStream("c:\shipping\ecs\response\" + filename, IO.FileMode.Create, IO.FileAccess.Write)
                         Dim sw As New System.IO.StreamWriter(fs)
 
@@ -139,10 +140,12 @@ Module Module1
                     End If
                 End If
             Else
-                ' A reply that is only whitespace closes the port and writes no response file.
+                ' A piece that is only whitespace closes the port and writes no response file.
+                ' Other pieces are joined as at 2400 baud.
                 If Trim(respmsg) <> "" Then
-                    respmsg = RemoveChars(respmsg)
-                    If respmsg.Length > 2 Then
+                    finalresponse = finalresponse + respmsg
+                    respmsg = RemoveChars(finalresponse)
+                    If respmsg.Length > 2 And finalresponse.TrimEnd(ControlChars.Cr, ControlChars.Lf) <> finalresponse Then
                         ComPort.Close()
                     End If
                     Try
