@@ -40,6 +40,12 @@ Public Class ScalingTests
         d.txtKey.Text = "P"
     End Sub
 
+    Private Shared Sub ChooseUsb(ByVal d As Scaling)
+        d.cmbScale.SelectedItem = "USB"
+        d.txtVid.Text = "0922"
+        d.txtPid.Text = "8003"
+    End Sub
+
     <Fact>
     Public Sub EachSavedScaleReplacesTheLastAndIsShownOnReopen()
         Using place As New Workplace()
@@ -57,11 +63,7 @@ Public Class ScalingTests
             Assert.Equal({"NetWork Scale", "127.0.0.1", "5001", "P"},
                          {network.cmbScale.Text, network.txtIPaddress.Text, network.txtPort.Text, network.txtNSkey.Text})
 
-            Dim usb = SaveAndReopen(network, Sub(d)
-                                                 d.cmbScale.SelectedItem = "USB"
-                                                 d.txtVid.Text = "0922"
-                                                 d.txtPid.Text = "8003"
-                                             End Sub)
+            Dim usb = SaveAndReopen(network, AddressOf ChooseUsb)
             Assert.Equal({"USB", "0922", "8003"}, {usb.cmbScale.Text, usb.txtVid.Text, usb.txtPid.Text})
             Assert.Equal({"USB", "0922", "8003"}, File.ReadAllLines(place.ShippingFile("scale.txt")))
             usb.Close()
@@ -71,11 +73,7 @@ Public Class ScalingTests
     <Fact>
     Public Sub SaveRefusesUsbWithoutVendorIdAndKeepsTheSavedScale()
         Using place As New Workplace()
-            Dim dialog = SaveAndReopen(Open(), Sub(d)
-                                                   d.cmbScale.SelectedItem = "USB"
-                                                   d.txtVid.Text = "0922"
-                                                   d.txtPid.Text = "8003"
-                                               End Sub)
+            Dim dialog = SaveAndReopen(Open(), AddressOf ChooseUsb)
             dialog.txtVid.Text = ""
             dialog.btnSave.PerformClick()
             Assert.Equal({"Enter Vendor Id"}, place.Messages)
