@@ -1,4 +1,3 @@
-Imports System.Threading.Thread
 Imports System.IO
 
 ''' <summary>

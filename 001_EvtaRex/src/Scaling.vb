@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Configuration.Install
 Imports System.Threading
 Imports System.Diagnostics
 Imports System.Xml
