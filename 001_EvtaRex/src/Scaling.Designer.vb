@@ -28,7 +28,7 @@ Partial Class Scaling
         Me.txtPort = New System.Windows.Forms.TextBox
         Me.Label8 = New System.Windows.Forms.Label
         Me.Label10 = New System.Windows.Forms.Label
-        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.GB_Network = New System.Windows.Forms.GroupBox
         Me.txtIPaddress = New System.Windows.Forms.TextBox
         Me.cmbScale = New System.Windows.Forms.ComboBox
         Me.Label9 = New System.Windows.Forms.Label
@@ -52,7 +52,7 @@ Partial Class Scaling
         Me.txtVid = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.GB_USB = New System.Windows.Forms.GroupBox
-        Me.GroupBox1.SuspendLayout()
+        Me.GB_Network.SuspendLayout()
         Me.GB_Serial.SuspendLayout()
         Me.GB_USB.SuspendLayout()
         Me.SuspendLayout()
@@ -104,22 +104,22 @@ Partial Class Scaling
         Me.Label10.TabIndex = 4
         Me.Label10.Text = "IP Address"
         '
-        'GroupBox1
+        'GB_Network
         '
-        Me.GroupBox1.Controls.Add(Me.txtNSkey)
-        Me.GroupBox1.Controls.Add(Me.Label11)
-        Me.GroupBox1.Controls.Add(Me.txtPort)
-        Me.GroupBox1.Controls.Add(Me.Label8)
-        Me.GroupBox1.Controls.Add(Me.txtIPaddress)
-        Me.GroupBox1.Controls.Add(Me.Label10)
-        Me.GroupBox1.Location = New System.Drawing.Point(512, 46)
-        Me.GroupBox1.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Padding = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.GroupBox1.Size = New System.Drawing.Size(273, 178)
-        Me.GroupBox1.TabIndex = 43
-        Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "Network Scale"
+        Me.GB_Network.Controls.Add(Me.txtNSkey)
+        Me.GB_Network.Controls.Add(Me.Label11)
+        Me.GB_Network.Controls.Add(Me.txtPort)
+        Me.GB_Network.Controls.Add(Me.Label8)
+        Me.GB_Network.Controls.Add(Me.txtIPaddress)
+        Me.GB_Network.Controls.Add(Me.Label10)
+        Me.GB_Network.Location = New System.Drawing.Point(512, 46)
+        Me.GB_Network.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.GB_Network.Name = "GB_Network"
+        Me.GB_Network.Padding = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.GB_Network.Size = New System.Drawing.Size(273, 178)
+        Me.GB_Network.TabIndex = 43
+        Me.GB_Network.TabStop = False
+        Me.GB_Network.Text = "Network Scale"
         '
         'txtIPaddress
         '
@@ -374,7 +374,7 @@ Partial Class Scaling
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.GradientInactiveCaption
         Me.ClientSize = New System.Drawing.Size(803, 294)
-        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.GB_Network)
         Me.Controls.Add(Me.cmbScale)
         Me.Controls.Add(Me.Label9)
         Me.Controls.Add(Me.btnTest)
@@ -386,8 +386,8 @@ Partial Class Scaling
         Me.MaximizeBox = False
         Me.Name = "Scaling"
         Me.Text = "xCarrier Scale Configuration"
-        Me.GroupBox1.ResumeLayout(False)
-        Me.GroupBox1.PerformLayout()
+        Me.GB_Network.ResumeLayout(False)
+        Me.GB_Network.PerformLayout()
         Me.GB_Serial.ResumeLayout(False)
         Me.GB_Serial.PerformLayout()
         Me.GB_USB.ResumeLayout(False)
@@ -401,7 +401,7 @@ Partial Class Scaling
     Friend WithEvents txtPort As System.Windows.Forms.TextBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GB_Network As System.Windows.Forms.GroupBox
     Friend WithEvents txtIPaddress As System.Windows.Forms.TextBox
     Friend WithEvents cmbScale As System.Windows.Forms.ComboBox
     Friend WithEvents Label9 As System.Windows.Forms.Label

@@ -14,7 +14,7 @@ Public Class Scaling
         If cmbScale.SelectedIndex = 1 Then
             Try
                 Try
-                    Dim StartarInfo As ProcessStartInfo
+                    Dim StartInfo As ProcessStartInfo
                     Dim sXML As String
                     Dim sFileName As String
                     Dim sFilePath As String
@@ -42,13 +42,13 @@ Public Class Scaling
                         Return
                     End Try
 
-                    StartarInfo = New ProcessStartInfo()
-                    StartarInfo.FileName = "scaleProcessor.exe"
+                    StartInfo = New ProcessStartInfo()
+                    StartInfo.FileName = "scaleProcessor.exe"
                     ' Only the file name is passed, not the path; the response is then looked for
                     ' under the same name in the response folder.
-                    StartarInfo.Arguments = sFileName
-                    StartarInfo.WindowStyle = ProcessWindowStyle.Hidden
-                    Process.Start(StartarInfo)
+                    StartInfo.Arguments = sFileName
+                    StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                    Process.Start(StartInfo)
                     ' The processor gets a fixed 2 seconds; if the response file is not there yet,
                     ' nothing is shown.
                     Thread.Sleep(2000)
@@ -305,7 +305,7 @@ Public Class Scaling
             End Try
             sreader.Close()
             sreader.Dispose()
-            ' GroupBox1 is not disabled here.
+            ' GB_Network is not disabled here.
             If strScaleType = "" Then
                 GB_Serial.Enabled = False
                 GB_USB.Enabled = False
@@ -321,15 +321,15 @@ Public Class Scaling
         If cmbScale.SelectedIndex = 1 Then
             GB_USB.Enabled = False
             GB_Serial.Enabled = True
-            GroupBox1.Enabled = False
+            GB_Network.Enabled = False
         ElseIf cmbScale.SelectedIndex = 2 Then
             GB_Serial.Enabled = False
             GB_USB.Enabled = True
-            GroupBox1.Enabled = False
+            GB_Network.Enabled = False
         ElseIf cmbScale.SelectedIndex = 3 Then
             GB_Serial.Enabled = False
             GB_USB.Enabled = False
-            GroupBox1.Enabled = True
+            GB_Network.Enabled = True
         End If
     End Sub
 End Class
