@@ -26,7 +26,6 @@ Public Class PrinterConfiguration
         Dim lPathLen As Long
         Dim lReturn As Long
         Dim sFilePathName As String
-        Dim x As Long 'declare your variables
         Dim sReturn As String
 
         Try
@@ -78,21 +77,12 @@ Public Class PrinterConfiguration
                     ' If the App Paths value is missing, path stays empty or Nothing, and the text
                     ' box is left unchanged.
                     path = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe", "", "")
-                    Dim FileName As String = "AcroRd32.exe"
-                    Dim appPath As String = ""
                     Dim dr As String()
                     dr = ListAllDrives()
                     For Each strDrive As String In dr
-
-
-                        appPath = strDrive
-
                         path1 = path
-                        If path1 = "" Then
-                            path1 = path
-                        End If
                         If path1 <> "" Then
-                            txtadobepath.Text = (path1)
+                            txtadobepath.Text = path1
                             Exit For
                         End If
                     Next
@@ -108,22 +98,12 @@ Public Class PrinterConfiguration
             ' This runs only when Adobe.txt exists but its first line came back empty.
             If File.Exists("C:\Shipping\Printers\Adobe.txt") And path1 = "" Then
                 path = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe", "", "")
-                Dim FileName As String = "AcroRd32.exe"
-                Dim appPath As String = ""
                 Dim dr As String()
                 dr = ListAllDrives()
                 For Each strDrive As String In dr
-
-
-                    appPath = strDrive
-
-
                     path1 = path
-                    If path1 = "" Then
-                        path1 = path
-                    End If
                     If path1 <> "" Then
-                        txtadobepath.Text = (path1)
+                        txtadobepath.Text = path1
                         Exit For
                     End If
                 Next
@@ -134,21 +114,15 @@ Public Class PrinterConfiguration
         Try
             If File.Exists("C:\Shipping\Printers\Adobe.txt") And path1 <> "" Then
                 path = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe", "", "")
-                Dim FileName As String = "AcroRd32.exe"
-                Dim appPath As String = ""
                 Dim dr As String()
                 dr = ListAllDrives()
                 For Each strDrive As String In dr
-
-
-                    appPath = strDrive
-
                     ' The saved path in path1 is kept; the registry value only fills an empty one.
                     If path1 = "" Then
                         path1 = path
                     End If
                     If path1 <> "" Then
-                        txtadobepath.Text = (path1)
+                        txtadobepath.Text = path1
                         Exit For
                     End If
                 Next
@@ -226,7 +200,6 @@ Public Class PrinterConfiguration
         Dim lPathLen As Long
         Dim lReturn As Long
         Dim sFilePathName As String
-        Dim x As Long 'declare your variables
         Dim sReturn As String
 
         Try
@@ -303,7 +276,7 @@ Public Class PrinterConfiguration
                     writer.Close()
                     writer.Dispose()
                     ' This is updated only after the file write succeeded.
-                    globalprinter = (CMB_Label.Text)
+                    globalprinter = CMB_Label.Text
                 Catch ex As Exception
                     saveError = ex.Message
                 End Try
@@ -336,7 +309,7 @@ Public Class PrinterConfiguration
                 Using writer As New StreamWriter("C:\Shipping\Printers\Laser.txt", True)
                     ' WriteLine adds a line ending, which ReadLine strips again on load.
                     writer.WriteLine(cmb_laser.Text)
-                    laserprinter = (cmb_laser.Text)
+                    laserprinter = cmb_laser.Text
                 End Using
             End If
         Catch ex As Exception
