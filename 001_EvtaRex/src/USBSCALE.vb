@@ -22,9 +22,9 @@ Public Class USBSCALE
         usb.VendorId = Int32.Parse(VID, System.Globalization.NumberStyles.HexNumber)
         usb.ProductId = Int32.Parse(PID, System.Globalization.NumberStyles.HexNumber)
         Try
-            Dim dc As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-            dc.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "   ASSIGNED VID AND PID TO USB PORT")
-            dc.Close()
+            Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+            logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "   ASSIGNED VID AND PID TO USB PORT")
+            logWriter.Close()
         Catch ex As Exception
 
         End Try
@@ -32,9 +32,9 @@ Public Class USBSCALE
         ' The handlers are attached first so any events raised by this check reach them.
         usb.CheckDevicePresent()
         Try
-            Dim dc2 As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-            dc2.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  SEND Weight ECHO Request ")
-            dc2.Close()
+            Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+            logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  SEND Weight ECHO Request ")
+            logWriter.Close()
         Catch ex As Exception
 
         End Try
@@ -51,23 +51,21 @@ Public Class USBSCALE
 
     Private Sub usb_OnSpecifiedDeviceRemoved(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            Dim dc As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-            dc.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & " REMOVED")
-            dc.Close()
+            Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+            logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & " REMOVED")
+            logWriter.Close()
         Catch ex As Exception
 
         End Try
     End Sub
 
     Private Sub usb_OnDataRecieved(ByVal sender As Object, ByVal args As UsbLibrary.DataRecievedEventArgs)
-        Dim weight As String = ""
-
         Dim byte1 As Double
         Dim byte2 As Double
         Try
-            Dim dc As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-            dc.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  DATA RECEIVED EVENT STARTED ")
-            dc.Close()
+            Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+            logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  DATA RECEIVED EVENT STARTED ")
+            logWriter.Close()
         Catch ex As Exception
 
         End Try
@@ -76,9 +74,9 @@ Public Class USBSCALE
         byte1 = args.data(4)
         result = args.data(4)
         Try
-            Dim dc As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-            dc.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  Byte1 " & byte1)
-            dc.Close()
+            Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+            logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  Byte1 " & byte1)
+            logWriter.Close()
         Catch ex As Exception
 
         End Try
@@ -86,9 +84,9 @@ Public Class USBSCALE
         byte2 = args.data(5)
         result = args.data(5)
         Try
-            Dim dc As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-            dc.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  Byte2 " & byte2)
-            dc.Close()
+            Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+            logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  Byte2 " & byte2)
+            logWriter.Close()
         Catch ex As Exception
 
         End Try
@@ -139,9 +137,9 @@ Public Class USBSCALE
             ' weight.
             result = totalweight
             Try
-                Dim dc As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-                dc.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  Total Weight " & totalweight)
-                dc.Close()
+                Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+                logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  Total Weight " & totalweight)
+                logWriter.Close()
             Catch ex As Exception
 
             End Try
@@ -151,9 +149,9 @@ Public Class USBSCALE
 
     Private Sub usb_OnDataSend(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            Dim dc As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
-            dc.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  DATA SEND TO USB")
-            dc.Close()
+            Dim logWriter As New StreamWriter("C:\Shipping\ECSLOG.txt", True)
+            logWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  DATA SEND TO USB")
+            logWriter.Close()
         Catch ex As Exception
 
         End Try
