@@ -112,15 +112,11 @@ Public Class PrinterConfiguration
 
         End Try
         Try
+            ' Here path1 holds the saved path, which is kept; no registry value is read.
             If File.Exists("C:\Shipping\Printers\Adobe.txt") And path1 <> "" Then
-                path = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Windows\CurrentVersion\App Paths\AcroRd32.exe", "", "")
                 Dim dr As String()
                 dr = ListAllDrives()
                 For Each strDrive As String In dr
-                    ' The saved path in path1 is kept; the registry value only fills an empty one.
-                    If path1 = "" Then
-                        path1 = path
-                    End If
                     If path1 <> "" Then
                         txtadobepath.Text = path1
                         Exit For
