@@ -33,19 +33,16 @@ Module Module1
 
                 End Try
 
+                ' An open error reaches the Catch below, which shows it.
+                If Not ComPort.IsOpen Then
+                    ComPort.Open()
+                End If
                 Try
-                    If Not ComPort.IsOpen Then
-                        ComPort.Open()
-                    End If
-                    Try
-                        Dim objWriter As New System.IO.StreamWriter("C:\Shipping\ECSLOG.txt", True)
-                        objWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  COMPORT OPEN ")
-                        objWriter.Close()
-                    Catch ex As Exception
-
-                    End Try
+                    Dim objWriter As New System.IO.StreamWriter("C:\Shipping\ECSLOG.txt", True)
+                    objWriter.WriteLine(Now.Hour & ":" & Now.Minute & ":" & Now.Second & "  COMPORT OPEN ")
+                    objWriter.Close()
                 Catch ex As Exception
-                    Throw
+
                 End Try
                 respmsg = ""
 
